@@ -182,6 +182,8 @@ Friend Class frmMain
         Loop
         objReader.Close()
         aFile.Close()
+        ' The size loaded into the box becomes the one in force.
+        txtMaxImageSize_Enter(txtMaxImageSize, EventArgs.Empty)
     End Sub
 
     Private Sub CreateIniFile(ByVal strIniFilename As String)
@@ -1213,8 +1215,8 @@ ErrorHandler:
                 strChecker = sFileText
                 ' Typographic quotes, dashes and ellipses become plain ASCII here, before cleaning
                 ' starts. If any character changed, the yellow label tells the user.
-                sFileText = Replace(sFileText, "“", """")
-                sFileText = Replace(sFileText, "”", """")
+                sFileText = Replace(sFileText, ChrW(&H201C), """")
+                sFileText = Replace(sFileText, ChrW(&H201D), """")
                 sFileText = Replace(sFileText, "`", "'")
                 sFileText = Replace(sFileText, "‘", "'")
                 sFileText = Replace(sFileText, "’", "'")
@@ -1258,6 +1260,9 @@ ErrorHandler:
                     End If
                 Loop
                 strUserFilePath = Trim(Microsoft.VisualBasic.Left(strOpenFilenamePath, iOf))
+                ' The thumbnail's temporary file and its copy are addressed relative to the current
+                ' directory. The Windows dialog leaves it at the page's folder, Mono's does not.
+                ChDir(strUserFilePath)
                 sreader.Close()
                 fstream.Close()
                 lblFeedback.Text = lblFeedback.Text & vbCrLf & "File " & strOpenFilenamePath & " opened for processing"
@@ -1296,7 +1301,7 @@ ErrorHandler:
                 MsgBox("File Save Operation was Cancelled by User - the updated HTML was not saved", MsgBoxStyle.Information, "File Not Saved")
             ElseIf DialogResult = Windows.Forms.DialogResult.OK Then
                 strStartSaveFilename = SaveFileDialog1.FileName()
-                iPtrBg = InStrRev(strStartSaveFilename, "\")
+                iPtrBg = Math.Max(InStrRev(strStartSaveFilename, "\"), InStrRev(strStartSaveFilename, "/"))
                 strPathCheck = Microsoft.VisualBasic.Left(strStartSaveFilename, iPtrBg)
                 ' Images were copied below strUserFilePath, and the tags point to them by relative
                 ' path. A page saved in another folder therefore needs an explicit YES.
@@ -1404,7 +1409,7 @@ ErrorHandler:
     End Function
 
 
-    Private Sub txtMaxImageSize_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtMaxImageSize_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMaxImageSize.Leave
         Dim intMaxImageSize As Integer
         intMaxImageSize = CInt(Val(txtMaxImageSize.Text))
         ' Allowed sizes are 30 to 800, inclusive. Val reads leading digits, so "250px" counts as
