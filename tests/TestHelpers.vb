@@ -92,6 +92,11 @@ Module TestHelpers
             answers.Dequeue()(frm)
         Catch ex As Exception
             Seen.Add("not answered: " & ex.Message)
+            ' A program that keeps opening dialogs would never return to the test.
+            If Seen.Count > 20 Then
+                Console.WriteLine("FAIL: dialogs keep coming: " & String.Join(" / ", Seen.ToArray()))
+                Environment.Exit(1)
+            End If
             For Each strButton As String In New String() {"Cancel", "No", "OK"}
                 Try
                     TypeAndPress(frm, Nothing, strButton)
