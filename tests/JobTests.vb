@@ -6,11 +6,6 @@ Public Class JobTests
         File.WriteAllText(strFile, strHtml, Text.Encoding.UTF8)
     End Sub
 
-    Private Shared Sub OpenPage(ByVal f As frmMain, ByVal strFile As String)
-        Answer("Open", strFile)
-        f.MenuFileOpen.PerformClick()
-    End Sub
-
     Public Shared Sub StartShowsProgramExpiredAndEnds()
         Dim strDir As String = AppDomain.CurrentDomain.BaseDirectory
         Dim prc As Process = Process.Start(New ProcessStartInfo("mono", "HTMLCleaner.exe") With {.WorkingDirectory = strDir, .UseShellExecute = False})

@@ -107,6 +107,12 @@ Module TestHelpers
         End Try
     End Sub
 
+    ' File > Open, with the page's path typed into the dialog.
+    Public Sub OpenPage(ByVal f As frmMain, ByVal strFile As String)
+        Answer("Open", strFile)
+        f.MenuFileOpen.PerformClick()
+    End Sub
+
     ' Starts a test with no dialog seen and no answer left over.
     Public Sub ClearDialogs()
         Seen.Clear()
