@@ -148,13 +148,16 @@ Friend Class frmMain
                         cmbCssFile.Text = strCssName
                         ' The combo box position and the strCssFiles index must stay in step,
                         ' because cmbCssFile_SelectedIndexChanged looks up code by SelectedIndex.
-                        ' The name is added to the list before this bound check runs.
+                        ' The name is added to the list before this bound check runs. Past the
+                        ' maximum it is taken out again, and the last stored style is shown.
                         intExistInList = cmbCssFile.Items.Count
-                        If intExistInList < intMaxCssFiles Then
+                        If intExistInList <= intMaxCssFiles Then
                             strCssFiles(intExistInList - 1) = strHoldCssString
                             txtCssLocation.Text = strCssFiles(intExistInList - 1)
                         Else
                             MsgBox("Index for CssFiles exceeds maximum of " & intMaxCssFiles, MsgBoxStyle.Critical, "Error on Load Init Files")
+                            cmbCssFile.SelectedIndex = intExistInList - 2
+                            cmbCssFile.Items.RemoveAt(intExistInList - 1)
                         End If
                     End If
                 Case "headerPref:"
@@ -346,11 +349,10 @@ Friend Class frmMain
             iFind = InStr(LCase(strReplaceVar), "<body", CompareMethod.Text)
             If iFind > 0 Then
                 ' Drops everything up to the "<body" text. The next two lines then cut through the
-                ' closing ">" of the body tag plus one more character. For "<body x>" & vbCrLf &
-                ' "Text", only vbLf & "Text" is left, so just the CR of a CRLF is removed.
+                ' closing ">" of the body tag, so for "<body x>Text" only "Text" is left.
                 strReplaceVar = Microsoft.VisualBasic.Right(strReplaceVar, Len(strReplaceVar) - (iFind + 4))
                 iFind = InStr(strReplaceVar, ">", CompareMethod.Text)
-                strReplaceVar = Microsoft.VisualBasic.Right(strReplaceVar, Len(strReplaceVar) - (iFind + 1))
+                strReplaceVar = Microsoft.VisualBasic.Right(strReplaceVar, Len(strReplaceVar) - iFind)
             End If
 
             ' First step is to get rid of excessive tab entries (3 & bigger ).
@@ -406,11 +408,14 @@ Friend Class frmMain
                     Else    ' Thumbnail found and image size is excessive and needs to be cleaned
                         ' strExtractTag must run first. It turns line breaks inside the tag into
                         ' spaces, and the " height=" and " width=" searches need a leading space.
-                        ' For example, <img src="a.gif" height=120 width=80> ends up as <img
-                        ' src="a.gif">.
+                        ' They run on the image tag alone. For example, <img src="a.gif"
+                        ' height=120 width=80> ends up as <img src="a.gif">.
                         strReplaceVar = strExtractTag(strReplaceVar, True)
-                        StripOutChars(strReplaceVar, " height=", " ")
-                        StripOutChars(strReplaceVar, " width=", " ")
+                        iFind = InStr(strReplaceVar, ">", CompareMethod.Text)
+                        strCurElement = Microsoft.VisualBasic.Left(strReplaceVar, iFind)
+                        StripOutChars(strCurElement, " height=", " ")
+                        StripOutChars(strCurElement, " width=", " ")
+                        strReplaceVar = strCurElement & Mid(strReplaceVar, iFind + 1)
 
                         ' This respacing runs on the whole remaining document, not just the image
                         ' tag.
@@ -520,14 +525,13 @@ Friend Class frmMain
             lblFeedback.Text = ""
             Exit Sub
 
-' strLastProc names the last routine that set it, which need not be the one that failed. Resume
-' Next continues with the statement after the failing one, so processing goes on after the
-' message.
+' strLastProc names the last routine that set it, which need not be the one that failed. Processing
+' stops after the message, and the code window keeps the page as it was.
 errhandler: ' User-defined error handler.
             Me.Cursor = System.Windows.Forms.Cursors.Default
             lblFeedback.Visible = False
             MsgBox("An unhandled error has occured during operation in " & strLastProc, MsgBoxStyle.Critical, "Warning")
-            Resume Next
+            Exit Sub
 
         End If
     End Sub
@@ -636,7 +640,7 @@ errhandler: ' User-defined error handler.
         strTag = strStripOutChars(strTag, "= ", "=")
         strTag = strStripOutChars(strTag, "  ", " ")
         strTag = strStripOutChars(strTag, " >", ">")
-        strTag = strStripOutChars(strTag, "< ", ">")
+        strTag = strStripOutChars(strTag, "< ", "<")
         strCleanUpTagSpacing = strTag
     End Function
 
@@ -1027,9 +1031,10 @@ errhandler: ' User-defined error handler.
             End If
 
             strNewSrc = Trim(Replace(strImgPath, "/", "\"))
-            ' Only the folder part is percent-decoded, so "my%20pics/" becomes "my pics\".
-            ' strFilename is used as written.
+            ' The folder and the file name are percent-decoded, so "my%20pics/" becomes
+            ' "my pics\".
             strSrcFolder = RemoveHexFromString(strNewSrc)
+            strFilename = RemoveHexFromString(strFilename)
             objFrmUpdateImage.strPathOrig = strSrcFolder
             objFrmUpdateImage.strLocalFilenameOrig = strFilename
             objFrmUpdateImage.imgFile = Nothing
@@ -1131,7 +1136,9 @@ errhandler: ' User-defined error handler.
             objFrmUpdateImage.Dispose()
         Else
             MsgBox("There appears to be an error in:" & strTagRemaining)
-
+            ' A tag with no source is kept as it is, and the loop goes on after it.
+            strConvertedBuffer = strConvertedBuffer & strSimpleTag
+            strUnconvertedBuffer = strTagRemaining
         End If
     End Sub
 
@@ -1299,6 +1306,7 @@ ErrorHandler:
             If DialogResult = Windows.Forms.DialogResult.Cancel Then
                 iChk = 1
                 MsgBox("File Save Operation was Cancelled by User - the updated HTML was not saved", MsgBoxStyle.Information, "File Not Saved")
+                Exit Sub
             ElseIf DialogResult = Windows.Forms.DialogResult.OK Then
                 strStartSaveFilename = SaveFileDialog1.FileName()
                 iPtrBg = Math.Max(InStrRev(strStartSaveFilename, "\"), InStrRev(strStartSaveFilename, "/"))
@@ -1578,7 +1586,9 @@ WriteFile:
         Dim strDefStringCss As String = cmbCssFile.Text
         Dim strNewCssName As String = Trim(InputBox("Enter style name for new CSS option", "Add CssStyle name", strDefStringCss))
         Dim strNewCssPath As String
-        If strNewCssName <> "" And Trim(txtCssLocation.Text) <> "" Then
+        If cmbCssFile.Items.Count >= intMaxCssFiles Then
+            MsgBox("Index for CssFiles exceeds maximum of " & intMaxCssFiles, MsgBoxStyle.Information, "No value added.")
+        ElseIf strNewCssName <> "" And Trim(txtCssLocation.Text) <> "" Then
             cmbCssFile.Items.Add(strNewCssName)
             intEntrySelect = cmbCssFile.Items.Count
             strNewCssPath = txtCssLocation.Text

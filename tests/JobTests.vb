@@ -53,13 +53,13 @@ Public Class JobTests
         f.cmbInstructor.SelectedIndex = 0
         f.txtTitle.Text = "Week 1"
         f.UTF16LE.Checked = True
-        f.txtCodeWindow.Text = "<html><head><title>old</title></head><BODY lang=EN>" & vbCrLf & "<!-- note --><P Class=""MsoNormal"" style=""margin:0"">Hello <span lang=""EN"">there</span> <a href=""http://example.org/"">site</a><o:p></o:p></P></body></html>"
+        f.txtCodeWindow.Text = "<html><head><title>old</title></head><BODY lang=EN><!-- note --><P Class=""MsoNormal"" style=""margin:0"">Hello <span lang=""EN"">there</span> <a href=""http://example.org/"">site</a><o:p></o:p></P></body></html>"
         Answer("OK")
         Click(f.btnProcessHtmlClean)
         Dim strOut As String = f.txtCodeWindow.Text
         Check(strOut.StartsWith(f.strDocType & f.strHeaderStartCode & "<meta http-equiv=""Content-Type"" content=""text/html;charset=utf-16le"">"), "new head: " & strOut)
         Check(strOut.Contains(f.txtCssLocation.Text & vbCrLf & "<title>Week 1</title>" & vbCrLf & "<meta name=""person"" content=""Ann Lee"" />"), "title and meta: " & strOut)
-        Check(strOut.Contains("</head><body>" & vbCrLf & "<div id=""introitus"">Module 1</div><hr /><a name=""top""></a>" & vbLf & "<p>Hello there <a href=""http://example.org/"" target=""_blank"">site</a></p>"), "cleaned body: " & strOut)
+        Check(strOut.Contains("</head><body>" & vbCrLf & "<div id=""introitus"">Module 1</div><hr /><a name=""top""></a><p>Hello there <a href=""http://example.org/"" target=""_blank"">site</a></p>"), "cleaned body: " & strOut)
         Check(strOut.EndsWith("</div>" & vbCrLf & "</body></html>"), "footer")
         Check(Clipboard.GetText() = strOut, "the clipboard holds the page")
         Check(Seen.Count = 1 AndAlso Seen(0).StartsWith("Processing Complete"), "size message")
@@ -69,9 +69,9 @@ Public Class JobTests
         Dim strFolder As String = NewFolder()
         Directory.CreateDirectory(strFolder & "pics")
         Using bmp As New Bitmap(400, 200)
-            bmp.Save(strFolder & "pics/photo.png", Imaging.ImageFormat.Png)
+            bmp.Save(strFolder & "pics/photo 1.png", Imaging.ImageFormat.Png)
         End Using
-        WritePage(strFolder & "page.htm", "<p>A</p><IMG SRC=""pics/photo.png"" alt=""Old"" width=400 height=200><p>B</p>")
+        WritePage(strFolder & "page.htm", "<p>A</p><IMG SRC=""pics/photo%201.png"" alt=""Old"" width=400><p>B</p><img alt=""none""><table><tr><td height=20>C</td></tr></table>")
         Dim strCurDir As String = Directory.GetCurrentDirectory()
         Dim f As frmMain = NewMain()
         OpenPage(f, strFolder & "page.htm")
@@ -84,15 +84,26 @@ Public Class JobTests
                    dlg.btnOK.PerformClick()
                End Sub)
         Answer("OK")
+        Answer("OK")
         Click(f.btnProcessHtmlClean)
-        Directory.SetCurrentDirectory(strCurDir)
-        Check(strStart = "Old|photo.png|images/|" & strFolder & "page.htm", "the dialog starts with the tag's values: " & strStart)
-        Check(File.Exists(strFolder & "images/photo.png"), "the image is copied below the page")
-        Using img As Image = Image.FromFile(strFolder & "images/thumbphoto.png")
+        Check(strStart = "Old|photo 1.png|images/|" & strFolder & "page.htm", "the dialog starts with the tag's values: " & strStart)
+        Check(File.Exists(strFolder & "images/photo 1.png"), "the image is copied below the page")
+        Using img As Image = Image.FromFile(strFolder & "images/thumbphoto 1.png")
             Check(img.Width = 100 And img.Height = 50, "thumbnail size")
         End Using
-        Check(f.txtCodeWindow.Text.Contains("<p>A</p><a href=""images/photo.png""><img src=""images/thumbphoto.png"" alt=""Map""></a><p>B</p>"), "the tag: " & f.txtCodeWindow.Text)
-        Check(Not File.Exists(strCurDir & "/images/thumbphoto.png") And Not File.Exists(strFolder & "tmztm000.tmp"), "no thumbnail outside the page's folder")
+        Check(f.txtCodeWindow.Text.Contains("<p>A</p><a href=""images/photo 1.png""><img src=""images/thumbphoto 1.png"" alt=""Map""></a><p>B</p><img alt=""none""><table><tr><td height=20>C</td></tr></table>"), "the tag: " & f.txtCodeWindow.Text)
+        Check(Seen.Count = 4 AndAlso Seen(2).Contains(": There appears to be an error in:"), "an image without a source is named once: " & String.Join(" / ", Seen.ToArray()))
+        Seen.Clear()
+        f.txtCodeWindow.Text = "<img src=""pics/photo%201.png"">"
+        Answer(Sub(frm)
+                   CType(frm, frmUpdateImage).txtImgFilename.Text = ""
+                   CType(frm, frmUpdateImage).btnOK.PerformClick()
+               End Sub)
+        Answer("OK")
+        Click(f.btnProcessHtmlClean)
+        Directory.SetCurrentDirectory(strCurDir)
+        Check(f.txtCodeWindow.Text = "<img src=""pics/photo%201.png"">" And Seen.Count = 2 AndAlso Seen(1).StartsWith("Warning: An unhandled error"), "a failed copy stops the cleaning: " & String.Join(" / ", Seen.ToArray()))
+        Check(Not File.Exists(strCurDir & "/images/thumbphoto 1.png") And Not File.Exists(strFolder & "tmztm000.tmp"), "no thumbnail outside the page's folder")
     End Sub
 
     Public Shared Sub SaveAsWritesTheChosenEncodingAndAsksForAnotherFolder()
@@ -113,7 +124,6 @@ Public Class JobTests
         Answer("Save", strOther & "out.htm")
         Answer("OK", "NO")
         Answer("Cancel")
-        Answer("OK")
         Answer("OK")
         f.MenuFileSaveAs.PerformClick()
         Check(Not File.Exists(strOther & "out.htm"), "NO writes nothing")
