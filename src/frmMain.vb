@@ -186,7 +186,7 @@ Friend Class frmMain
         objReader.Close()
         aFile.Close()
         ' The size loaded into the box becomes the one in force.
-        txtMaxImageSize_Enter(txtMaxImageSize, EventArgs.Empty)
+        txtMaxImageSize_Leave(txtMaxImageSize, EventArgs.Empty)
     End Sub
 
     Private Sub CreateIniFile(ByVal strIniFilename As String)
@@ -954,7 +954,6 @@ errhandler: ' User-defined error handler.
         Dim bResizeImagePic As Boolean
         Dim iOldSrcModFile As Integer
         Dim strNewSrc As String
-        Dim strTempSet As String
         Dim strTemp2sSet As String
         Dim strNewImgFrt As String
         Dim strNewImgBck As String
@@ -973,7 +972,7 @@ errhandler: ' User-defined error handler.
         Dim strSimpleTag As String
         Dim i As Integer
         strImgSrc = ""
-        strTempSet = ""
+        strAltTagText = ""
         strEndOfTag = ""
         ' Scans only the first tag. Characters after "src=" or "alt=" are collected until the
         ' closing double quote, which resets the state to 3. Single quotes count as ordinary
@@ -1006,7 +1005,7 @@ errhandler: ' User-defined error handler.
                         strImgSrc = strImgSrc + Mid(strSimpleTag, i, 1)
 
                     Case 2
-                        strTempSet = strTempSet + Mid(strSimpleTag, i, 1)
+                        strAltTagText = strAltTagText + Mid(strSimpleTag, i, 1)
                     Case 3
                         strTemp2sSet = strTemp2sSet + Mid(strSimpleTag, i, 1)
                 End Select
@@ -1040,7 +1039,7 @@ errhandler: ' User-defined error handler.
             objFrmUpdateImage.imgFile = Nothing
             objFrmUpdateImage.imgThumb = Nothing
             objFrmUpdateImage.imgThumbResized = Nothing
-            objFrmUpdateImage.txtAltTag.Text = strTempSet
+            objFrmUpdateImage.txtAltTag.Text = strAltTagText
             objFrmUpdateImage.txtImgDescription.Text = ""
             objFrmUpdateImage.txtImgFilename.Text = ""
             objFrmUpdateImage.strPathNew = ""
@@ -1417,7 +1416,7 @@ ErrorHandler:
     End Function
 
 
-    Private Sub txtMaxImageSize_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMaxImageSize.Leave
+    Private Sub txtMaxImageSize_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMaxImageSize.Leave
         Dim intMaxImageSize As Integer
         intMaxImageSize = CInt(Val(txtMaxImageSize.Text))
         ' Allowed sizes are 30 to 800, inclusive. Val reads leading digits, so "250px" counts as
