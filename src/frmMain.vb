@@ -90,7 +90,6 @@ Friend Class frmMain
 
     Private Sub loadInitFiles()
         Dim intEntrySelect As Integer
-        Dim iCnt As Integer
         Dim iPtr As Integer
         Dim intExistInList As Integer
         Dim strTitleLine As String
@@ -140,7 +139,6 @@ Friend Class frmMain
                     ' The code starts 11 characters after the marker, and an entry with empty code
                     ' is skipped.
                     Dim pCssFormat As Integer = InStr(strImportLine, "CssStrings:")
-                    iCnt = strCssFiles.Length()
                     strHoldCssString = Mid(strImportLine, pCssFormat + 11)
                     If Len(strHoldCssString) > 0 Then
                         strCssName = Mid(strImportLine, 1, pCssFormat - 1)
@@ -297,7 +295,6 @@ Friend Class frmMain
             Dim strCurrentHtml As String ' stores the HTML file r/w from memory
             Dim strCombineText As String ' lump working object
             Dim strFoundChars As String ' verifies save status of program
-            Dim sSaveStr As String ' used for temporary storage of file
             Dim lngOrigLen As Integer ' Used for determining transfer size - Original Filesize
             Dim iName As Integer, iFind As Integer, iPtrStart As Integer, iPtrEnd As Integer ' used to facilitate conversion
             Dim iFindSrc As Integer
@@ -419,8 +416,7 @@ Friend Class frmMain
 
                         ' This respacing runs on the whole remaining document, not just the image
                         ' tag.
-                        strCurElement = strRemoveSpacesInTags(strReplaceVar)
-                        strReplaceVar = strCurElement
+                        strReplaceVar = strRemoveSpacesInTags(strReplaceVar)
                         ' UpdateImageFileName takes both buffers ByRef. It appends the rebuilt tag
                         ' to strCurrentHtml and replaces strReplaceVar with the text after the
                         ' tag. That is what moves the loop forward in this branch.
@@ -512,10 +508,9 @@ Friend Class frmMain
 
 
             txtCodeWindow.Text = strCurrentHtml
-            sSaveStr = strCurrentHtml
             ' The clipboard is cleared first, then loaded with the finished page.
             Clipboard.SetDataObject("")
-            Clipboard.SetDataObject(sSaveStr)
+            Clipboard.SetDataObject(strCurrentHtml)
             Me.Cursor = System.Windows.Forms.Cursors.Default
             ' The saving is 1 - new/old. For 10000 characters cleaned down to 7500 it shows
             ' 25.00%. The new length includes the injected head, header and footer, so a small
@@ -645,20 +640,7 @@ errhandler: ' User-defined error handler.
     End Function
 
     Private Function strStripOutChars(ByVal strTag As String, ByVal strRemove As String, ByVal strInject As String) As String
-        Dim bRemove As Boolean
-        Dim iRemoveCount As Integer
-        Dim strTemp As String
-        strTemp = ""
-        iRemoveCount = 0
-        bRemove = True
-        strTemp = Replace(strTag, strRemove, strInject)
-        If strTemp = strTag Then
-            bRemove = False
-        Else
-            bRemove = True
-        End If
-        strTag = strTemp
-        strStripOutChars = strTemp
+        strStripOutChars = Replace(strTag, strRemove, strInject)
     End Function
 
     Private Function strFixTagCase(ByVal strTag As String) As String
@@ -793,42 +775,10 @@ errhandler: ' User-defined error handler.
 
     End Function
     Private Function strRemoveSpacesInTags(ByVal strOriginal As String) As String
-        Dim iFind As Integer
-        Dim iSecondFind As Integer
-        Dim strTemp1 As String
-        Dim strTemp2 As String
         Dim strSystemResult As String
-        Dim strTrimTagResult As String
-        strTemp1 = ""
-        strTemp2 = ""
-        strSystemResult = ""
-        strTrimTagResult = ""
-        iFind = InStr(strOriginal, "<", CompareMethod.Text)
-        If iFind > 0 Then
-            strTemp1 = Microsoft.VisualBasic.Left(strOriginal, iFind)
-        End If
-        iSecondFind = InStr(strOriginal, ">", CompareMethod.Text)
-        If iSecondFind > 0 Then
-            strTemp2 = Microsoft.VisualBasic.Right(strOriginal, Len(strOriginal) - iSecondFind)
-        End If
-        If iFind > 0 Then
-            If iSecondFind > 0 Then
-                strSystemResult = Mid(strOriginal, iFind, (iSecondFind - iFind + 1))
-            Else
-                strSystemResult = Mid(strOriginal, iFind, Len(strOriginal) - iFind)
-            End If
-        Else    ' no < tag found
-            If iSecondFind > 0 Then
-                strSystemResult = Mid(strOriginal, iSecondFind, Len(strOriginal) - iSecondFind)
-            Else
-                strSystemResult = strOriginal
-            End If
-        End If
-
         strSystemResult = strOriginal
-        ' The assignment above sets the input string as the result. These replacements then apply
-        ' to the whole string, text included. LF is handled before CR, so "a" & vbCrLf & ">"
-        ' becomes "a" & vbCr & ">" and then "a>".
+        ' These replacements apply to the whole string, text included. LF is handled before CR, so
+        ' "a" & vbCrLf & ">" becomes "a" & vbCr & ">" and then "a>".
         strSystemResult = Replace(strSystemResult, Chr(10) & ">", ">")
         strSystemResult = Replace(strSystemResult, Chr(13) & ">", ">")
         strSystemResult = Replace(strSystemResult, "  ", " ")
@@ -1105,7 +1055,6 @@ errhandler: ' User-defined error handler.
                 strNewSrc = Trim(Replace(strImagePathNew & strNewImgFilename, "\", "/"))
                 strNewImgFrt = "<a href=""" & strNewSrc & """>" ' vbCrLf should not be used
                 strNewSrc = Trim(Replace(strImagePathNew & "thumb" & strNewImgFilename, "\", "/"))
-                strNewSrc = strNewSrc
                 strNewImgBck = "</a>"
             Else
                 strNewImgFrt = ""
@@ -1166,8 +1115,6 @@ errhandler: ' User-defined error handler.
         ' GetAttr raises an error for a missing path, which jumps to ErrorHandler and leaves the
         ' result False. An existing file that is not a folder also returns False.
         On Error GoTo ErrorHandler
-        ' File name and Path to use.
-        Dim intTest = GetAttr(Path)
 
         ' If an error occured, the directory doesn't exist.
         If (GetAttr(Path) And FileAttribute.Directory) = FileAttribute.Directory Then
@@ -1386,7 +1333,6 @@ ErrorHandler:
         Dim lngHexValue As Integer
         Dim iFindElement As Integer
         Dim strTemp2 As String
-        ' The temporary thumbnail file is addressed relative to the current directory.
         Dim strTemp As String
         Dim schHexHolder As String
         strTemp = ""
@@ -1422,7 +1368,7 @@ ErrorHandler:
         ' Allowed sizes are 30 to 800, inclusive. Val reads leading digits, so "250px" counts as
         ' 250. An out-of-range entry restores the current value.
         If intMaxImageSize >= constMinImageSize And intMaxImageSize <= constMaxImageSize Then
-            iMaxImageSize = CInt(Val(txtMaxImageSize.Text))
+            iMaxImageSize = intMaxImageSize
         Else
             MsgBox("The MaxImageSize parameter needs to be between " & constMinImageSize & " and " & constMaxImageSize, MsgBoxStyle.Exclamation, "Image Size out of range")
             txtMaxImageSize.Text = Convert.ToString(iMaxImageSize)
@@ -1549,7 +1495,7 @@ WriteFile:
         strLastProc = "menuHelpInstructions"
         Dim iRunProgram As Integer
         Dim strHelpMsgOutput As String
-        strHelpMsgOutput = CStr("Instructions:" & vbCrLf & vbCrLf & "Instructions are found in the file HtmlCleaner_Instructions.htm.")
+        strHelpMsgOutput = "Instructions:" & vbCrLf & vbCrLf & "Instructions are found in the file HtmlCleaner_Instructions.htm."
         txtCodeWindow.Text = strHelpMsgOutput
 
         ' Process.Start opens the help page with the program associated with .htm files.
