@@ -17,10 +17,6 @@ Friend Class frmMain
     Const constVersionNumber = "1.9.0"
     Const constExpirationDate = "December 30, 2009"
     Const constWarningDate = "December 15, 2009"
-    ''' <summary>
-    ''' The load reads this name, but the existence check and every write use the literal
-    ''' "\html_cleaner.ini". Both must stay the same.
-    ''' </summary>
     Const constFilenameHtmlSettings = "html_cleaner.ini"
     Const strHelpfileName = "HtmlCleaner_Instructions.htm"
 
@@ -95,8 +91,8 @@ Friend Class frmMain
         Dim strTitleLine As String
         Dim strImportLine As String
         strPathToApplication = App_Path()
-        If Not System.IO.File.Exists(strPathToApplication & "\html_cleaner.ini") Then
-            CreateIniFile(strPathToApplication & "\html_cleaner.ini")
+        If Not System.IO.File.Exists(strPathToApplication & "\" & constFilenameHtmlSettings) Then
+            CreateIniFile(strPathToApplication & "\" & constFilenameHtmlSettings)
         End If
 
         Dim aFile As New System.IO.FileStream(strPathToApplication & "\" & constFilenameHtmlSettings, System.IO.FileMode.Open, System.IO.FileAccess.ReadWrite, System.IO.FileShare.ReadWrite)
@@ -281,7 +277,7 @@ Friend Class frmMain
         strLastProc = "saveSettingsToIni"
         iResult = MsgBox("Do you wish to save current values?", MsgBoxStyle.YesNo, "Save Settings")
         If iResult = MsgBoxResult.Yes Then
-            CreateIniFile(strPathToApplication & "\html_cleaner.ini")
+            CreateIniFile(strPathToApplication & "\" & constFilenameHtmlSettings)
         End If
     End Sub
 
@@ -1389,7 +1385,7 @@ ErrorHandler:
         If strTag <> "" Then
             cmbInstructor.Items.Add(strTag)
             cmbInstructor.Text = strTag
-            CreateIniFile(strPathToApplication & "\html_cleaner.ini")
+            CreateIniFile(strPathToApplication & "\" & constFilenameHtmlSettings)
         Else
             MsgBox("Null entered as new value - no updated made", MsgBoxStyle.Information, "No value added.")
         End If
@@ -1406,7 +1402,7 @@ ErrorHandler:
         If strTag <> "" Then
             cmbCourse.Items.Add(strTag)
             cmbCourse.Text = strTag
-            CreateIniFile(strPathToApplication & "\html_cleaner.ini")
+            CreateIniFile(strPathToApplication & "\" & constFilenameHtmlSettings)
         Else
             MsgBox("Null entered as new value - no updated made", MsgBoxStyle.Information, "No value added.")
         End If
@@ -1499,7 +1495,7 @@ WriteFile:
         txtCodeWindow.Text = strHelpMsgOutput
 
         ' Process.Start opens the help page with the program associated with .htm files.
-        Process.Start(strPathToApplication & "\HtmlCleaner_Instructions.htm")
+        Process.Start(strPathToApplication & "\" & strHelpfileName)
 
     End Sub
 
@@ -1512,8 +1508,8 @@ WriteFile:
         txtFooterTitle.Text = "&nbsp;"
         txtFooterPost.Text = "</div>"
         txtMaxImageSize.Text = "300"
-        strDocType = "<!DOCTYPE HTML PUBLIC ""-//W3C//DTD HTML 4.01 Transitional//EN"">" & vbCrLf
-        strHeaderStartCode = "<html><head>" & vbCrLf
+        strDocType = strDocType_Orig
+        strHeaderStartCode = strHeaderStartCode_Orig
         txtCssLocation.Text = "<link href=""d2l07.css"" type=""text/css"" rel=""stylesheet"">"
     End Sub
 
@@ -1540,7 +1536,7 @@ WriteFile:
             ' Line breaks are replaced because each ini entry must fit on one line.
             strNewCssPath = Replace(strNewCssPath, vbCrLf, " ")
             strCssFiles(intEntrySelect - 1) = strNewCssPath
-            CreateIniFile(strPathToApplication & "\html_cleaner.ini")
+            CreateIniFile(strPathToApplication & "\" & constFilenameHtmlSettings)
             cmbCssFile.Text = strNewCssName
         Else
             MsgBox("Null entered as new value - no updated made", MsgBoxStyle.Information, "No value added.")
